@@ -26,13 +26,12 @@ Public Class PowerChanger
         SysProc.Start()
 
         Dim NameLineFound As Boolean = False
-        ' The loop reads to the end of the output, so every line containing "Name" overwrites the
-        ' previous value and the last one wins.
         While NameLineFound = False And Not SysProc.StandardOutput.EndOfStream
             Dim Line As String = SysProc.StandardOutput.ReadLine
             If Line.Contains("Name") Then
                 Line = Line.Replace("Name", "")
                 CurrentPowerConfig = Line.Trim
+                NameLineFound = True
             End If
         End While
 
