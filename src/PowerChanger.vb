@@ -34,6 +34,7 @@ Public Class PowerChanger
                 NameLineFound = True
             End If
         End While
+        SysProc.Dispose()
 
         ' A plan is only marked if this text equals a listed line exactly; otherwise nothing is
         ' selected.
@@ -74,6 +75,7 @@ Public Class PowerChanger
         SysProc.Start()
         ' Wait for powercfg, because closing the main form ends the application.
         SysProc.WaitForExit()
+        SysProc.Dispose()
         Me.Close()
     End Sub
 
