@@ -3,7 +3,6 @@ Public Class PowerChanger
     Dim CurrentPowerConfig As String
 
     Private Sub PowerChanger_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim Screen As Screen = Screen.PrimaryScreen
         Dim WorkingArea As Rectangle = Screen.GetWorkingArea(Me)
         ' Puts the window at the bottom-left of the working area, above the taskbar.
         Me.Location = New Point(WorkingArea.Left,
